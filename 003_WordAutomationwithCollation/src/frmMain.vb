@@ -48,6 +48,31 @@ Public Class frmMain
             Throw New Exception(ex.Message)
         End Try
     End Function
+    'This function returns the selected paragraphs, and the selected text through text. Each
+    'paragraph ends with a paragraph mark, so the last item is empty.
+    Private Function getStringArray(ByRef text As String) As String()
+        text = wsel.Text
+        Return text.Split(ENTER_BREAK)
+    End Function
+    'This sub writes the sorted paragraphs back over the selection, last to first for Descending.
+    Private Sub showResult(ByVal strArray() As String, ByVal text As String)
+        Dim paragraphs As New List(Of String)
+        For Each item As String In strArray
+            If item <> "" Then paragraphs.Add(item)
+        Next
+        If rbDescending.Checked Then paragraphs.Reverse()
+        Dim result As String = String.Join(ENTER_BREAK, paragraphs)
+        If text.EndsWith(ENTER_BREAK) Then result &= ENTER_BREAK
+        wsel.Text = result
+    End Sub
+    'This function checks that something is selected in Word.
+    Private Function isSelectCorrect(ByVal wsel As Word.Selection) As Boolean
+        If wsel.Type = Word.WdSelectionType.wdNoSelection OrElse wsel.Type = Word.WdSelectionType.wdSelectionIP Then
+            MsgBox("Please select the text or the table to sort.", MsgBoxStyle.Exclamation, "Contoso Language Lab")
+            Return False
+        End If
+        Return True
+    End Function
     'This function check input is numeric or other.(0 to 9)
     Private Function areNumbers(ByRef strArray() As String) As Boolean
         Try
