@@ -83,7 +83,7 @@ Module ChildProcess
     ''' Runs the child with the given settings, waits for it to end, and returns what it printed.
     ''' </summary>
     Public Function Run(ByVal settings As Dictionary(Of String, String), ParamArray args() As String) As String
-        Dim start As New ProcessStartInfo("mono", """" & Assembly.GetExecutingAssembly().Location & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim start As New ProcessStartInfo("mono", """" & New Uri(Assembly.GetExecutingAssembly().CodeBase).LocalPath & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         For Each setting In settings
             start.EnvironmentVariables(setting.Key) = setting.Value
         Next
