@@ -49,7 +49,7 @@ End Class
 ''' <summary>
 ''' A program's path that ends the process (End) runs here, in a child process: the program starts
 ''' from its own Main, its message boxes are answered and printed a line each, and once its window is
-''' up the steps are done on it: "control=text" sets a control's text, "click=control" clicks it, and
+''' up and loaded, the steps are done on it: "control=text" sets a control's text, "click=control" clicks it, and
 ''' "reply=Yes" answers a message box (in order).
 ''' </summary>
 Module ChildProcess
@@ -60,7 +60,7 @@ Module ChildProcess
         Dim steps As New Timer With {.Interval = 100}
         AddHandler steps.Tick, Sub()
                                    Dim main As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = args(0) AndAlso f.Visible)
-                                   If main Is Nothing Then Return
+                                   If main Is Nothing OrElse New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "OnLoad") Then Return
                                    steps.Stop()
                                    For Each [step] As String In args.Skip(1).Where(Function(a) Not a.StartsWith("reply="))
                                        Dim parts() As String = [step].Split({"="c}, 2)

@@ -193,7 +193,8 @@ Public Class EXCELSORT
                         End Try
                 End Select
             End If
-            list = Nothing
+            ' After a message the sort is undone: the dialog comes back, and a second OK sorts.
+            If Not Me.IsDisposed Then frmcheck.Hide() : Me.Show()
         Catch exp As Exception
             MsgBox(exp.Message & vbCrLf & "Exception Source : " & _
                    exp.Source, MsgBoxStyle.Critical, "TordeTec Cambodia")
@@ -322,9 +323,9 @@ Public Class EXCELSORT
                 Try
                     If collate.collateNumber(array1(numsortby), array2(numsortby), PLCKhmerCollation.FORMAT.YEAR) = 1 Then Return 1
                     If collate.collateNumber(array1(numsortby), array2(numsortby), PLCKhmerCollation.FORMAT.YEAR) = 2 Then Return 2
-                    If numthenby > 0 Then
-                        If collate.collateNumber(array1(numsortby), array2(numsortby), PLCKhmerCollation.FORMAT.YEAR) = 1 Then Return 11
-                        If collate.collateNumber(array1(numsortby), array2(numsortby), PLCKhmerCollation.FORMAT.YEAR) = 2 Then Return 22
+                    If numthenby >= 0 Then
+                        If collate.collateNumber(array1(numthenby), array2(numthenby), PLCKhmerCollation.FORMAT.YEAR) = 1 Then Return 11
+                        If collate.collateNumber(array1(numthenby), array2(numthenby), PLCKhmerCollation.FORMAT.YEAR) = 2 Then Return 22
                         Return 0
                     Else
                         Return 0
