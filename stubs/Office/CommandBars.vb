@@ -29,10 +29,10 @@ Namespace Microsoft.Office.Core
         Public ReadOnly Property Controls As New CommandBarControls
 
         ''' <summary>
-        ''' The first control, in the bar or in its menus, whose tag is Tag; Nothing when there is none.
+        ''' The bar's first control whose tag is Tag; Nothing when there is none.
         ''' </summary>
         Public Function FindControl(Optional ByVal Type As Object = Nothing, Optional ByVal Id As Object = Nothing, Optional ByVal Tag As Object = Nothing, Optional ByVal Visible As Object = Nothing, Optional ByVal Recursive As Object = Nothing) As CommandBarControl
-            Return Controls.find(CStr(Tag))
+            Return Controls.list.Find(Function(c) c.Tag = CStr(Tag))
         End Function
     End Class
 
@@ -66,17 +66,6 @@ Namespace Microsoft.Office.Core
                 Return list.Count
             End Get
         End Property
-
-        Friend Function find(ByVal tag As String) As CommandBarControl
-            For Each control As CommandBarControl In list
-                If control.Tag = tag Then Return control
-                If TypeOf control Is CommandBarPopup Then
-                    Dim inner As CommandBarControl = CType(control, CommandBarPopup).Controls.find(tag)
-                    If inner IsNot Nothing Then Return inner
-                End If
-            Next
-            Return Nothing
-        End Function
     End Class
 
     Public Class CommandBarControl
