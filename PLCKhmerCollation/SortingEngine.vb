@@ -1,5 +1,3 @@
-Imports PLCKhmerCollation
-
 Namespace PLCKhmerSorting
 
     ''' <summary>

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Answers the message boxes (and a file dialog) that a form shows, on the form's own thread, and
 ''' keeps their texts. Replies are given in order; a message box with no reply left gets OK.

@@ -1,5 +1,3 @@
-Imports Excel_Collation
-
 Public Class ExcelSortingTests
 
     Private ReadOnly workbook As String = Path.Combine(Path.GetTempPath(), "excel-" & Guid.NewGuid().ToString("N") & ".tsv")

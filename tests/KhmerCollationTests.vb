@@ -1,6 +1,3 @@
-Imports KhmerCollation
-Imports Microsoft.Office.Interop
-
 Public Class KhmerCollationTests
 
     Private Const installFolder As String = "/Program Files/TALRITEC Software/Khmer Unicode Collation"

@@ -1,5 +1,3 @@
-Imports SortingTextFile
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class SortingTextFileTests

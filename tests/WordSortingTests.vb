@@ -1,5 +1,3 @@
-Imports Word_Automation_with_Collation
-
 Public Class WordSortingTests
 
     Private ReadOnly document As String = Path.Combine(Path.GetTempPath(), "word-" & Guid.NewGuid().ToString("N") & ".txt")
