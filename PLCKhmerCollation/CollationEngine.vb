@@ -70,7 +70,7 @@ Namespace PLCKhmerCollation
             Return code(String.CompareOrdinal(x, y))
         End Function
 
-        ' A weight a character: its code point times 16, leaving out the marks U+17CB to U+17D1 and
+        ' One weight a character: its code point times 16, leaving out the marks U+17CB to U+17D1 and
         ' the zero-width characters U+200B to U+200D. Under the Chuon Nath rule a nikahit or reahmuk
         ' vowel weighs just above ៅ, in the dictionary's order.
         Private Shared Function weights(ByVal text As String, ByVal chuonNath As Boolean) As List(Of Integer)
@@ -79,7 +79,7 @@ Namespace PLCKhmerCollation
             While i < text.Length
                 Dim vowel As Integer = -1
                 If chuonNath Then
-                    vowel = Array.FindIndex(nikahitVowels, Function(v) String.CompareOrdinal(text, i, v, 0, v.Length) = 0 AndAlso i + v.Length <= text.Length)
+                    vowel = Array.FindIndex(nikahitVowels, Function(v) String.CompareOrdinal(text, i, v, 0, v.Length) = 0)
                 End If
                 If vowel >= 0 Then
                     result.Add(&H17C5 * 16 + vowel + 1)

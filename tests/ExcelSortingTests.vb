@@ -7,9 +7,8 @@ Public Class ExcelSortingTests
         Return New Dictionary(Of String, String) From {{"EXCEL_WORKBOOK", workbook}, {"EXCEL_SELECTION", selection}}
     End Function
 
-    ' Opens the dialog over the stand-in Excel's sheet and selection, and sets it up; the messages
-    ' are answered with the replies.
-    Private Function openDialog(ByVal sheet() As String, ByVal selection As String, ByVal answers As MessageBoxes) As EXCELSORT
+    ' Opens the dialog over the stand-in Excel's sheet and selection; the caller answers its messages.
+    Private Function openDialog(ByVal sheet() As String, ByVal selection As String) As EXCELSORT
         File.WriteAllLines(workbook, sheet)
         For Each setting In settings(selection)
             Environment.SetEnvironmentVariable(setting.Key, setting.Value)
@@ -21,14 +20,14 @@ Public Class ExcelSortingTests
 
     <Fact>
     Public Sub SortsRowsBySortByThenByThenByColumn()
-        Using answers As New MessageBoxes, form As EXCELSORT = openDialog(rows, "A1:C4", answers)
+        Using answers As New MessageBoxes, form As EXCELSORT = openDialog(rows, "A1:C4")
             form.cmbThenby.Text = "Column B"
             form.optDesc2.Checked = True
             form.cmdOK.PerformClick()
             Assert.Equal("The process has been successfully completed.", answers.Texts.Last())
         End Using
         Assert.Equal({"ក" & vbTab & "៣" & vbTab & "4", "ក" & vbTab & "១០" & vbTab & "2", "ខ" & vbTab & "២" & vbTab & "1", "គ" & vbTab & "២" & vbTab & "3"}, File.ReadAllLines(workbook))
-        Using answers As New MessageBoxes, form As EXCELSORT = openDialog(rows, "A1:C4", answers)
+        Using answers As New MessageBoxes, form As EXCELSORT = openDialog(rows, "A1:C4")
             form.cmbType1.Text = "Number"
             form.cmbSortby.Text = "Column B"
             form.optDesc1.Checked = True
@@ -41,12 +40,12 @@ Public Class ExcelSortingTests
 
     <Fact>
     Public Sub SortsOneColumnAndAWholeColumnWithBlanksBelow()
-        Using answers As New MessageBoxes, form As EXCELSORT = openDialog({"កៅ", "កុំ", "កូ", "កុ"}, "A1:A4", answers)
+        Using answers As New MessageBoxes, form As EXCELSORT = openDialog({"កៅ", "កុំ", "កូ", "កុ"}, "A1:A4")
             form.cmbRule.Text = "PAN Rule"
             form.cmdOK.PerformClick()
         End Using
         Assert.Equal({"កុ", "កុំ", "កូ", "កៅ"}, File.ReadAllLines(workbook))
-        Using answers As New MessageBoxes, form As EXCELSORT = openDialog({"a" & vbTab & "២", "b", "c" & vbTab & "១០", "d", "e" & vbTab & "១"}, "B:B", answers)
+        Using answers As New MessageBoxes, form As EXCELSORT = openDialog({"a" & vbTab & "២", "b", "c" & vbTab & "១០", "d", "e" & vbTab & "១"}, "B:B")
             form.cmbType1.Text = "Number"
             form.optDesc1.Checked = True
             form.cmdOK.PerformClick()
@@ -56,7 +55,7 @@ Public Class ExcelSortingTests
 
     <Fact>
     Public Sub AnEmptiedTypeOrRuleBringsTheDialogBackForASecondOK()
-        Using answers As New MessageBoxes, form As EXCELSORT = openDialog(rows, "A1:C4", answers)
+        Using answers As New MessageBoxes, form As EXCELSORT = openDialog(rows, "A1:C4")
             form.cmbType1.Text = ""
             form.cmdOK.PerformClick()
             Assert.Equal("Please select type before sorting process.", answers.Texts.Last())
@@ -76,7 +75,7 @@ Public Class ExcelSortingTests
 
     <Fact>
     Public Sub CancelAsksFirst()
-        Using answers As New MessageBoxes(DialogResult.OK, DialogResult.No), form As EXCELSORT = openDialog(rows, "A1:C4", answers)
+        Using answers As New MessageBoxes(DialogResult.OK, DialogResult.No), form As EXCELSORT = openDialog(rows, "A1:C4")
             form.cmdCancel.PerformClick()
             Assert.Equal("Are you sure you want to quit program?", answers.Texts.Last())
             Assert.True(form.Visible)
