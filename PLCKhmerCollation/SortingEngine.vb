@@ -48,11 +48,23 @@ Namespace PLCKhmerSorting
         ''' Reorders whole rows (the first index) by the cell in the 0-based column.
         ''' </summary>
         Public Sub sortMultiDimensionArray(ByRef table(,) As String, ByVal column As Integer, ByVal colSize As Integer, ByVal rowSize As Integer, ByVal rule As RULE)
+            sortMultiDimensionArray(table, column, colSize, rowSize, Function(keys) sortedOrder(keys, rule))
+        End Sub
+
+        ''' <summary>
+        ''' Reorders whole rows by the number in the 0-based column, as sortNumber orders numbers.
+        ''' </summary>
+        Public Sub sortMultiDimensionArray(ByRef table(,) As String, ByVal column As Integer, ByVal colSize As Integer, ByVal rowSize As Integer, ByVal format As FORMAT)
+            sortMultiDimensionArray(table, column, colSize, rowSize, Function(keys) sortedOrder(keys, Function(a, b) collate.collateNumber(a, b, PLCKhmerCollation.FORMAT.YEAR)))
+        End Sub
+
+        ' Reorders whole rows by the order that orderOf gives the column's cells.
+        Private Sub sortMultiDimensionArray(ByVal table(,) As String, ByVal column As Integer, ByVal colSize As Integer, ByVal rowSize As Integer, ByVal orderOf As Func(Of String(), Integer()))
             Dim keys(rowSize - 1) As String
             For r As Integer = 0 To rowSize - 1
                 keys(r) = table(r, column)
             Next
-            Dim order() As Integer = sortedOrder(keys, rule)
+            Dim order() As Integer = orderOf(keys)
             Dim rows(,) As String = CType(table.Clone(), String(,))
             For r As Integer = 0 To rowSize - 1
                 For c As Integer = 0 To colSize - 1

@@ -40,14 +40,14 @@ Public Class WordSortingTests
 
     <Fact>
     Public Sub SortsTableRowsByTheChosenColumn()
-        Dim table() As String = {"ក" & vbTab & "៣" & vbTab & "a", "ខ" & vbTab & "១" & vbTab & "b", "គ" & vbTab & "២" & vbTab & "c"}
+        Dim table() As String = {"ក" & vbTab & "៣" & vbTab & "a", "ខ" & vbTab & "១០" & vbTab & "b", "គ" & vbTab & "២" & vbTab & "c"}
         sortDocument(table, "Text", Sub(f) f.cmbSortBy.Text = "Column 2")
-        Assert.Equal({"ខ" & vbTab & "១" & vbTab & "b", "គ" & vbTab & "២" & vbTab & "c", "ក" & vbTab & "៣" & vbTab & "a"}, File.ReadAllLines(document))
+        Assert.Equal({"ខ" & vbTab & "១០" & vbTab & "b", "គ" & vbTab & "២" & vbTab & "c", "ក" & vbTab & "៣" & vbTab & "a"}, File.ReadAllLines(document))
         sortDocument(table, "Number", Sub(f)
                                           f.cmbSortBy.Text = "Column 2"
                                           f.rbDescending.Checked = True
                                       End Sub)
-        Assert.Equal({"ក" & vbTab & "៣" & vbTab & "a", "គ" & vbTab & "២" & vbTab & "c", "ខ" & vbTab & "១" & vbTab & "b"}, File.ReadAllLines(document))
+        Assert.Equal({"ខ" & vbTab & "១០" & vbTab & "b", "ក" & vbTab & "៣" & vbTab & "a", "គ" & vbTab & "២" & vbTab & "c"}, File.ReadAllLines(document))
         File.WriteAllLines(document, table)
         Dim output As String = ChildProcess.Run(New Dictionary(Of String, String) From {{"WORD_DOCUMENT", document}}, "frmMain", "cmbSortBy=Column 4", "click=bntOK")
         Assert.Contains("Please check the column number and try again.", output)

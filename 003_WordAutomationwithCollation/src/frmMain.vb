@@ -78,8 +78,7 @@ Public Class frmMain
         Try
             Dim i As Integer = 0
             Dim blnCheck As Boolean = True
-            ' The loop stops before the last element, so that one is never checked.
-            While (i < strArray.Length - 1) And (blnCheck = True)
+            While (i < strArray.Length) And (blnCheck = True)
                 Dim j As Integer = 0
                 While j < strArray(i).Length And blnCheck = True
                     ' Only the ten Khmer digit characters pass. ASCII digits, signs, separators
@@ -120,6 +119,7 @@ Public Class frmMain
                             End If
                         Case Else
                             MsgBox("The rule selected is not available.", MsgBoxStyle.Exclamation, "Contoso Language Lab")
+                            Return False
                     End Select
                 Case "Number"
                     If areNumbers(strArray) Then
@@ -215,9 +215,9 @@ Public Class frmMain
             ' here.
             selectVAL = selectVAL.Substring(selectVAL.IndexOf(" ") + 1)
             myColNum = CType(selectVAL, Short)
-            ' The upper bound is the column count of the selection, not of the table. A return of
-            ' -1 tells callers the message has already been shown.
-            If myColNum < 1 OrElse myColNum > wsel.Columns.Count Then
+            ' The upper bound is the column count of the table. A return of -1 tells callers the
+            ' message has already been shown.
+            If myColNum < 1 OrElse myColNum > wsel.Tables(1).Columns.Count Then
                 MsgBox("Please check the column number and try again.", MsgBoxStyle.Exclamation, "Contoso Language Lab")
                 Return -1
             End If
@@ -253,8 +253,8 @@ Public Class frmMain
                             Return
                     End Select
                 Case "Number"
-                    ' Table numbers use the text sort with LEA_CHHOING rather than sortNumber.
-                    sortEng.sortMultiDimensionArray(strArray, colNum, colSize, rowSize, RULE.LEA_CHHOING)
+                    ' Table numbers sort by value, as sortNumber does.
+                    sortEng.sortMultiDimensionArray(strArray, colNum, colSize, rowSize, FORMAT.KHMER)
                     Return
                 Case Else
                     MsgBox("The type selected is not available.", MsgBoxStyle.Information, "Contoso Language Lab")
