@@ -104,7 +104,7 @@ Public Class EXCELSORT
                 Select Case cmbType1.Text
                     Case "Text"
                         Try
-                            If cmbRule.Text = "" Then
+                            If cmbRule.Items.IndexOf(cmbRule.Text) < 0 Then
                                 MsgBox("Please select the column number and rule before sorting.", _
                                        MsgBoxStyle.Exclamation, "TordeTec Cambodia")
                             Else
@@ -218,12 +218,11 @@ Public Class EXCELSORT
                         For j = 0 To stcol - 1
                             ' Cells with one index walks the range row by row, left to right, so
                             ' every stcol consecutive cells form one row array. For A1:C2, cells
-                            ' 1-3 are row 1 and cells 4-6 are row 2. Text is the displayed string,
-                            ' and that string is what writeResult later writes back as the cell
-                            ' value.
+                            ' 1-3 are row 1 and cells 4-6 are row 2. Value is the cell's value,
+                            ' not its displayed text, and writeResult later writes it back.
                             rng = xlsheet.Range(stadd).Cells(m + 1)
                             Dim ahahh As String
-                            ahahh = rng.Text
+                            ahahh = CStr(rng.Value)
                             temp(j) = ahahh.Trim
                             m = m + 1
                         Next j
@@ -508,7 +507,7 @@ Public Class EXCELSORT
                     Do
                         If Not rng.Text Is Nothing Then
                             ReDim Preserve temp(i)
-                            temp(i) = rng.Text.Trim
+                            temp(i) = CStr(rng.Value).Trim
                             i += 1
                             rng = xlsheet.Range(stadd).FindNext(rng)
                         End If
