@@ -257,7 +257,7 @@ Public Class Form1
                         Case "Number"
                             sortEng.sortNumber(sortWords, FORMAT.UNDER_CHUON_NATH)
                         Case Else
-                            MsgBox("Format for sorting given is invalid.", MsgBoxStyle.Information, "Example Language Lab")
+                            MsgBox("Format for sorting given is invalid.", MsgBoxStyle.Information, "Example Language Lab") : Exit Sub
                     End Select
                 Case "PAN Rule"
                     Select Case cmbFormat.Text
@@ -273,10 +273,10 @@ Public Class Form1
                         Case "Number"
                             sortEng.sortNumber(sortWords, FORMAT.PAN)
                         Case Else
-                            MsgBox("Format for sorting given is invalid.", MsgBoxStyle.Information, "Example Language Lab")
+                            MsgBox("Format for sorting given is invalid.", MsgBoxStyle.Information, "Example Language Lab") : Exit Sub
                     End Select
                 Case Else
-                    MsgBox("Rule for sorting given is invalid.", MsgBoxStyle.Information, "Example Language Lab")
+                    MsgBox("Rule for sorting given is invalid.", MsgBoxStyle.Information, "Example Language Lab") : Exit Sub
             End Select
 
             ' Cleared so the file text is not reused as the start of the output.
