@@ -83,9 +83,9 @@ Public Class KhmerCollationTests
         menuBar.Controls.Add(MsoControlType.msoControlPopup).Caption = "&Help"
         Dim controls As New MsOfficeControls
         controls.SetApplicationObject = word
-        Dim menu As CommandBarPopup = controls.AddMenu("&Help", "Khmer")
+        Dim menu As CommandBarPopup = controls.AddMenu("&Help", "&Khmer Tools (TALRITEC)")
         Assert.Equal({"&File", "&Khmer Tools (TALRITEC)", "&Help"}, captions(menuBar.Controls))
-        Assert.Equal(1, controls.AddMenu(1, "Khmer").Index)
+        Assert.Equal(1, controls.AddMenu(1, "&Khmer Tools (TALRITEC)").Index)
         Assert.Equal("act", controls.AddButtonInMenu(menu, "Sort", "act").OnAction)
         Assert.Null(controls.AddButtonInMenu(menu, "Plain").OnAction)
         Assert.Equal(MsoButtonStyle.msoButtonCaption, controls.AddButtonInMenu(menu, "Typed", MsoControlType.msoControlButton, "act").Style)

@@ -93,18 +93,19 @@ Public Class Connect
 
             OrigPath = Environment.CurrentDirectory
             ' The tool starts with its install folder as the working directory. The previous
-            ' directory is restored after launch.
+            ' directory is restored after launch, or after a failed one.
             Environment.CurrentDirectory = RootPath + "\Program Files\TALRITEC Software\Khmer Unicode Collation"
 
             Path = RootPath + "\Program Files\TALRITEC Software\Khmer Unicode Collation"
             ' Wait is False, so Shell returns once the process starts. The directory is
             ' restored without waiting for the tool to exit.
             Call Shell(Path & "\wordSorting.exe", AppWinStyle.NormalFocus, False)
-            Environment.CurrentDirectory = OrigPath
         Catch ex As Exception
             ' Any failure, such as a missing executable, is shown in a message box instead of
             ' reaching the host.
             MsgBox(ex.Message, MsgBoxStyle.Information, "PAN Localization Cambodia of TELRIVIK")
+        Finally
+            Environment.CurrentDirectory = OrigPath
         End Try
     End Sub
 
@@ -127,9 +128,10 @@ Public Class Connect
 
             Path = RootPath + "\Program Files\TALRITEC Software\Khmer Unicode Collation"
             Call Shell(Path & "\ExcelSorting.exe", AppWinStyle.NormalFocus, False)
-            Environment.CurrentDirectory = OrigPath
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, "PAN Localization Cambodia of TELRIVIK")
+        Finally
+            Environment.CurrentDirectory = OrigPath
         End Try
     End Sub
 End Class

@@ -55,7 +55,7 @@ Public Class MsOfficeControls
                    CommandBarPopup)
         With mnuCtrl
             ' The Tag copies this caption, ampersand included, so DelMenu needs the exact string.
-            .Caption = "&Khmer Tools (TALRITEC)"
+            .Caption = ctlname
             .Visible = True
             .Tag = .Caption
         End With
@@ -73,7 +73,7 @@ Public Class MsOfficeControls
                        ObjApp.CommandBars("Menu Bar").Controls.Add(MsoControlType.msoControlPopup, , , AfterMenu, True), _
                    CommandBarPopup)
         With mnuCtrl
-            .Caption = "&Khmer Tools (TALRITEC)"
+            .Caption = ctlname
             .Visible = True
             .Tag = .Caption
         End With
