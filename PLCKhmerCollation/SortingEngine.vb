@@ -41,7 +41,7 @@ Namespace PLCKhmerSorting
         End Sub
 
         Public Sub sortNumber(ByRef numbers() As String, ByVal format As FORMAT)
-            reorder(numbers, sortedOrder(numbers, Function(a, b) collate.collateNumber(a, b, PLCKhmerCollation.FORMAT.YEAR)))
+            reorder(numbers, numberOrder(numbers))
         End Sub
 
         ''' <summary>
@@ -55,7 +55,7 @@ Namespace PLCKhmerSorting
         ''' Reorders whole rows by the number in the 0-based column, as sortNumber orders numbers.
         ''' </summary>
         Public Sub sortMultiDimensionArray(ByRef table(,) As String, ByVal column As Integer, ByVal colSize As Integer, ByVal rowSize As Integer, ByVal format As FORMAT)
-            sortMultiDimensionArray(table, column, colSize, rowSize, Function(keys) sortedOrder(keys, Function(a, b) collate.collateNumber(a, b, PLCKhmerCollation.FORMAT.YEAR)))
+            sortMultiDimensionArray(table, column, colSize, rowSize, AddressOf numberOrder)
         End Sub
 
         ' Reorders whole rows by the order that orderOf gives the column's cells.
@@ -86,6 +86,11 @@ Namespace PLCKhmerSorting
         Private Function sortedOrder(ByVal items() As String, ByVal rule As RULE) As Integer()
             If rule = RULE.CHUON_NATH Then Return sortedOrder(items, AddressOf collate.collateChounnatRule)
             Return sortedOrder(items, AddressOf collate.collateGeneralRule)
+        End Function
+
+        ' The indexes of the numbers in their numeric order.
+        Private Function numberOrder(ByVal numbers() As String) As Integer()
+            Return sortedOrder(numbers, Function(a, b) collate.collateNumber(a, b, PLCKhmerCollation.FORMAT.YEAR))
         End Function
 
         ' The indexes of the items in the order of compare, whose codes are the engine's (1 after,
