@@ -35,10 +35,10 @@ Public Class EXCELSORT
     ''' </summary>
     Private stadd As String
     ''' <summary>
-    ''' b becomes True only for a one-column selection. It then routes cmdOK to the Find-based
-    ''' whole-column path instead of sortarray.
+    ''' oneColumn becomes True only for a one-column selection. It then routes cmdOK to the
+    ''' Find-based whole-column path instead of sortarray.
     ''' </summary>
-    Private b As Boolean = False
+    Private oneColumn As Boolean = False
     ''' <summary>
     ''' i and j are fields shared as loop counters by several methods, so a loop over one must not
     ''' call another method of this class that resets it.
@@ -110,7 +110,7 @@ Public Class EXCELSORT
                             Else
                                 Select Case cmbRule.Text
                                     Case "Chuon Nath Dictionary"
-                                        If b = True Then
+                                        If oneColumn = True Then
                                             Try
                                                 temp = getdatawholecolumn()
                                                 sortEng.sort(temp, PLCKhmerSorting.RULE.ChounNath)
@@ -125,7 +125,7 @@ Public Class EXCELSORT
                                             writeResult(array1)
                                         End If
                                     Case "PAN Rule"
-                                        If b = True Then
+                                        If oneColumn = True Then
                                             Try
                                                 temp = getdatawholecolumn()
                                                 sortEng.sort(temp, PLCKhmerSorting.RULE.PAN)
@@ -154,7 +154,7 @@ Public Class EXCELSORT
                                 MsgBox("Please select the column number and rule before sorting.", _
                                        MsgBoxStyle.Exclamation, "TordeTec Cambodia")
                             Else
-                                If b = True Then
+                                If oneColumn = True Then
                                     Try
                                         temp = getdatawholecolumn()
                                         ' Runs before writedatawholecolumn clears the column, so a
@@ -237,9 +237,9 @@ Public Class EXCELSORT
                     End
                 End If
             Else
-                b = True
+                oneColumn = True
             End If
-            If b = False And list.Count = 0 Then
+            If oneColumn = False And list.Count = 0 Then
                 If list.Count = 0 Then
                     frmcheck.Close()
                     MsgBox("The application found no valid record to be sorted." & vbCrLf & _
@@ -338,17 +338,17 @@ Public Class EXCELSORT
 
     ''' <summary>
     ''' Selection sort. Each pass scans the remaining rows, keeps the least (Asc) or greatest (Desc)
-    ''' row under compare, moves it to ga and removes it from list. So n rows cost about n²/2
-    ''' comparisons, e.g. 1,000 rows take about 500,000. A row replaces the current pick only on a
-    ''' strict result, so rows that compare equal keep their original order. list refers to the
-    ''' caller's Collection, so that collection is empty when this returns.
+    ''' row under compare, moves it to sortedRows and removes it from list. So n rows cost about
+    ''' n²/2 comparisons, e.g. 1,000 rows take about 500,000. A row replaces the current pick only
+    ''' on a strict result, so rows that compare equal keep their original order. list refers to
+    ''' the caller's Collection, so that collection is empty when this returns.
     ''' </summary>
     Private Function sortarray(ByVal list As Collection, ByRef numsortby As Integer, ByRef numthenby As Integer, _
         ByVal SortedOption As SortType, ByVal Thenoption As ThenType, ByVal ruletype As Rule) As Collection
         Dim j As Integer
         Dim index As Integer
         Dim checkarray() As String
-        Dim ga As New Collection
+        Dim sortedRows As New Collection
         Select Case SortedOption
             Case SortType.Asc
                 Try
@@ -377,7 +377,7 @@ Public Class EXCELSORT
                                 End Select
                             End If
                         Next j
-                        ga.Add(checkarray)
+                        sortedRows.Add(checkarray)
                         list.Remove(index)
                     Loop
                 Catch exp As Exception
@@ -407,14 +407,14 @@ Public Class EXCELSORT
                                 End Select
                             End If
                         Next j
-                        ga.Add(checkarray)
+                        sortedRows.Add(checkarray)
                         list.Remove(index)
                     Loop
                 Catch exp As Exception
                     Throw New Exception(exp.Message)
                 End Try
         End Select
-        sortarray = ga
+        sortarray = sortedRows
     End Function
 
     Private Sub checkNumber(ByVal getarray() As String)
@@ -530,8 +530,8 @@ Public Class EXCELSORT
     End Function
 
     ''' <summary>
-    ''' Only called when b is True, which getinitdatafromExcel sets only for a one-column selection.
-    ''' Descending writes the engine's result from last to first.
+    ''' Only called when oneColumn is True, which getinitdatafromExcel sets only for a one-column
+    ''' selection. Descending writes the engine's result from last to first.
     ''' </summary>
     Private Sub writedatawholecolumn(ByVal getarr() As String, ByVal sort As SortType)
         Dim rng2 As excel.Range
@@ -576,7 +576,7 @@ Public Class EXCELSORT
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EXCELSORT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim getarray() As String
         Dim stcolumn As String
 
