@@ -95,12 +95,11 @@ Public Class EXCELSORT
                     ' secondary column.
                     numthenby = cmbThenby.SelectedIndex
                 End If
-                ' The defaults are 2, the Desc value in SortType and ThenType. A checked Ascending
-                ' button switches them to 1.
-                SortedOption = 2
-                Thenoption = 2
-                If optAsc1.Checked Then SortedOption = 1
-                If optAsc2.Checked Then Thenoption = 1
+                ' The defaults are Desc. A checked Ascending button switches them to Asc.
+                SortedOption = SortType.Desc
+                Thenoption = ThenType.Desc
+                If optAsc1.Checked Then SortedOption = SortType.Asc
+                If optAsc2.Checked Then Thenoption = ThenType.Asc
                 Select Case cmbType1.Text
                     Case "Text"
                         Try
@@ -221,9 +220,7 @@ Public Class EXCELSORT
                             ' 1-3 are row 1 and cells 4-6 are row 2. Value is the cell's value,
                             ' not its displayed text, and writeResult later writes it back.
                             rng = xlsheet.Range(stadd).Cells(m + 1)
-                            Dim ahahh As String
-                            ahahh = CStr(rng.Value)
-                            temp(j) = ahahh.Trim
+                            temp(j) = CStr(rng.Value).Trim
                             m = m + 1
                         Next j
                         list.Add(temp)
@@ -617,10 +614,10 @@ Public Class EXCELSORT
                 ' "$A$1:$C$10" splits into "", "A", "1:", "C", "10", so parts 1 and 3 are the
                 ' first and last column letters. A whole-column address such as "$B:$B" gives
                 ' three parts, with the letters in part 1 (with a trailing colon) and part 2.
-                getarray = stadd.Split(CChar("$"))
+                getarray = stadd.Split("$"c)
                 If Not stcol = 1 Then
                     If getarray.Length = 3 Then
-                        Dim exceptionCol() As String = getarray(1).Split(CChar(":"))
+                        Dim exceptionCol() As String = getarray(1).Split(":"c)
                         ' For "$A:$C", part 1 is "A:" and the letter before the colon is compared
                         ' with "C". A whole-column selection spanning several columns ends the
                         ' program here.
