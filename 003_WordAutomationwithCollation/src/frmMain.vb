@@ -14,7 +14,7 @@ Public Class frmMain
     Private sortEng As SortingEngine
     Const COLUMN_BREAK = vbCr & ChrW(7)
     Const ROW_BREAK As String = COLUMN_BREAK + COLUMN_BREAK
-    Const ENTER_BREAK As Char = CChar(Microsoft.VisualBasic.vbCr)
+    Const ENTER_BREAK As Char = ControlChars.Cr
 
     ''' <summary>
     ''' Word interop and Windows Forms need a single-threaded apartment.
@@ -101,7 +101,7 @@ Public Class frmMain
     Private Function sortArray(ByRef strArray() As String) As Boolean
         Try
             ' Cases match the display text of the combo boxes, so these strings must stay equal to
-            ' the items added in Form1_Load.
+            ' the items added in frmMain_Load.
             Select Case cmbType.Text
                 Case "Text"
                     Select Case cmbChooseRule.Text
@@ -147,7 +147,7 @@ Public Class frmMain
             Dim tbl As Word.Table = wsel.Tables(1)
             Dim strArray(tbl.Rows.Count - 1, tbl.Columns.Count - 1) As String
             If initializeArray(strArray, tbl) = True Then
-                Dim myColNum As Integer = getColunmNumber() - 1
+                Dim myColNum As Integer = getColumnNumber() - 1
                 If myColNum = -1 Then
                     Me.Close()
                 Else
@@ -186,7 +186,7 @@ Public Class frmMain
     'This function initialize array called as a data grid.
     Private Function initializeArray(ByRef strArray(,) As String, ByRef tbl As Word.Table) As Boolean
         Try
-            Dim colNum As Integer = getColunmNumber()
+            Dim colNum As Integer = getColumnNumber()
             For I As Integer = 1 To tbl.Rows.Count
                 ' For numbers, only the sort column is checked, and before the row is copied.
                 ' Other columns are taken as they are. A failing row leaves the array partly
@@ -206,7 +206,7 @@ Public Class frmMain
         End Try
     End Function
     'This function to get column number is choosing.
-    Private Function getColunmNumber() As Integer
+    Private Function getColumnNumber() As Integer
         Try
             Dim myColNum As Integer
             Dim selectVAL As String = cmbSortBy.Text
@@ -306,7 +306,7 @@ Public Class frmMain
             End
         End Try
     End Sub
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
         Try
             sortEng = New SortingEngine
