@@ -16,7 +16,7 @@ Public Class Connect
     Dim applicationObject As Object
     Dim addInInstance As Object
     Dim WrdApp As Microsoft.Office.Interop.Word.Application
-    Dim XslApp As Microsoft.Office.Interop.Excel.Application
+    Dim XlsApp As Microsoft.Office.Interop.Excel.Application
 
 
     ''' <summary>
@@ -25,7 +25,7 @@ Public Class Connect
     ''' </summary>
     Private WithEvents BtnWrdSort As CommandBarButton
 
-    Private WithEvents BtnXslSort As CommandBarButton
+    Private WithEvents BtnXlsSort As CommandBarButton
 
     Dim Path, RootPath, OrigPath As String
 
@@ -39,7 +39,7 @@ Public Class Connect
             Dim MsOfficeControl As New MsOfficeControls(WrdApp)
             MsOfficeControl.DelButton("Standard", "Khmer Sorting") 'remove a special tollbar button
         ElseIf TypeOf applicationObject Is Excel.Application Then
-            Dim MsOfficeControl As New MsOfficeControls(XslApp)
+            Dim MsOfficeControl As New MsOfficeControls(XlsApp)
             MsOfficeControl.DelButton("Standard", "Khmer Sorting") 'remove a special tollbar button
         End If
     End Sub
@@ -70,11 +70,11 @@ Public Class Connect
             BtnWrdSort = MsOfficeControl.AddButtonInToolBar("Standard", "Khmer Sorting", _
                        "!<" & "KhmerCollation.Connect" & ">")
         ElseIf TypeOf applicationObject Is Excel.Application Then
-            XslApp = CType(applicationObject, Microsoft.Office.Interop.Excel.Application)
+            XlsApp = CType(applicationObject, Microsoft.Office.Interop.Excel.Application)
             'Add Control on the Toolbar button
-            Dim MsOfficeControl As New MsOfficeControls(XslApp)
+            Dim MsOfficeControl As New MsOfficeControls(XlsApp)
             MsOfficeControl.DelButton("Standard", "Khmer Sorting") 'remove a special tollbar button
-            BtnXslSort = MsOfficeControl.AddButtonInToolBar("Standard", "Khmer Sorting", _
+            BtnXlsSort = MsOfficeControl.AddButtonInToolBar("Standard", "Khmer Sorting", _
                        "!<" & "KhmerCollation.Connect" & ">")
         End If
     End Sub
@@ -84,7 +84,6 @@ Public Class Connect
             'sets the root path of the MS Windows, Normal C/Windows folder
             Dim tmp() As String
             'sets the first string in root path array to the only root path without the windows derectory
-            ReDim tmp(Environment.SystemDirectory.Split("\"c).Length)
             tmp = Environment.SystemDirectory.Split("\"c)
             ' The first segment of the system path is the drive. For example,
             ' "C:\Windows\system32" gives "C:", so the tool folder becomes "C:\Program
@@ -112,12 +111,11 @@ Public Class Connect
     ''' <summary>
     ''' Same steps as the Word handler, but this one starts ExcelSorting.exe.
     ''' </summary>
-    Private Sub BtnXslSort_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) Handles BtnXslSort.Click
+    Private Sub BtnXlsSort_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) Handles BtnXlsSort.Click
         Try
             'sets the root path of the MS Windows, Normal C/Windows folder
             Dim tmp() As String
             'sets the first string in root path array to the only root path without the windows derectory
-            ReDim tmp(Environment.SystemDirectory.Split("\"c).Length)
             tmp = Environment.SystemDirectory.Split("\"c)
             RootPath = tmp(0)
 
