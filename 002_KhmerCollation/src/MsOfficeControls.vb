@@ -32,11 +32,11 @@ Public Class MsOfficeControls
     ''' </summary>
     Public Sub DelButton(ByVal ComBarName As String, ByVal CtrlName As String)
         'dele of command bars control from top of the programe
-        Dim ComBar As CommandBarControl
-        ComBar = CType(ObjApp.CommandBars(ComBarName).FindControl(, , CtrlName, , ), CommandBarControl)
+        Dim ComBarCtrl As CommandBarControl
+        ComBarCtrl = CType(ObjApp.CommandBars(ComBarName).FindControl(, , CtrlName, , ), CommandBarControl)
 
-        If IsNothing(ComBar) Then
-        Else : ComBar.Delete()
+        If IsNothing(ComBarCtrl) Then
+        Else : ComBarCtrl.Delete()
         End If
     End Sub
 
@@ -85,7 +85,7 @@ Public Class MsOfficeControls
         Dim MybtnControl As CommandBarButton
 
         MybtnControl = CType( _
-                          myctl.Controls.Add(1, , , , True), _
+                          myctl.Controls.Add(MsoControlType.msoControlButton, , , , True), _
                                                      CommandBarButton)
         With MybtnControl
 
@@ -107,7 +107,7 @@ Public Class MsOfficeControls
         Dim MybtnControl As CommandBarButton
 
         MybtnControl = CType( _
-                          myctl.Controls.Add(1, , , , True), _
+                          myctl.Controls.Add(MsoControlType.msoControlButton, , , , True), _
                                                      CommandBarButton)
         With MybtnControl
 
@@ -143,9 +143,9 @@ Public Class MsOfficeControls
         'Add a button to new menu add function
         Dim MyBtnCtlr As CommandBarButton
 
-        ' Type 1 is a plain button. The final True makes it temporary, so it is not saved with the
-        ' host's toolbars.
-        MyBtnCtlr = CType(ObjApp.CommandBars(BasicToolBarName).Controls.Add(1, , , , True), CommandBarButton)
+        ' msoControlButton is a plain button. The final True makes it temporary, so it is not saved
+        ' with the host's toolbars.
+        MyBtnCtlr = CType(ObjApp.CommandBars(BasicToolBarName).Controls.Add(MsoControlType.msoControlButton, , , , True), CommandBarButton)
         With MyBtnCtlr
             .Caption = btnname
             .Tag = .Caption
@@ -159,7 +159,7 @@ Public Class MsOfficeControls
         'Add a button to new menu add function
         Dim MyBtnCtlr As CommandBarButton
 
-        MyBtnCtlr = CType(ObjApp.CommandBars(BasicToolBarName).Controls.Add(1, , , , True), CommandBarButton)
+        MyBtnCtlr = CType(ObjApp.CommandBars(BasicToolBarName).Controls.Add(MsoControlType.msoControlButton, , , , True), CommandBarButton)
         With MyBtnCtlr
             .Caption = btnname
             .Tag = .Caption
@@ -187,9 +187,9 @@ Public Class MsOfficeControls
         Return mySubCtlCtlr
     End Function
 
-    Public Sub New(ByVal SetWordObject As Object)
+    Public Sub New(ByVal OfficeApplication As Object)
         'send office application object
-        ObjApp = SetWordObject
+        ObjApp = OfficeApplication
     End Sub
 
     ''' <summary>
