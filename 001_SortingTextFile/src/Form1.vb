@@ -62,15 +62,12 @@ Public Class Form1
     ''' the original exception is dropped.
     ''' </summary>
     Private Function getFileContent(ByVal fileName As String) As String
-        Dim fileTmp As StreamReader
         Dim tmpStr As String = ""
 
         Try
-            fileTmp = File.OpenText(fileName)
             Dim myReader As New StreamReader(fileName)
             tmpStr = myReader.ReadToEnd()
             myReader.Close()
-            fileTmp.Close()
         Catch
             Throw New Exception("The source file does not exist..")
         End Try
@@ -112,17 +109,16 @@ Public Class Form1
 
 #End Region
 
-#Region "getFileDirectory - get file directory prior to sorting"
+#Region "getPathWithoutExtension - get the file's path without its extension"
 
-    'to get the file directory
-    Private Function getFileDirectory(ByVal filename As String) As String
-        Dim inputFileDir As String
-        Dim tmpFileDir As String
+    'to get the file's path without its extension
+    Private Function getPathWithoutExtension(ByVal filename As String) As String
+        Dim tmpPath As String
         Dim tmpStr() As String = Nothing
         Dim i As Integer
 
         Try
-            'to get the file directory without file name and extension
+            'the text after the last dot is the extension
             tmpStr = filename.Split(".")
 
             ' A name with no dot has no extension to strip, so it is returned unchanged.
@@ -132,15 +128,14 @@ Public Class Form1
                 ' Joins every piece except the last and puts the dots back, so only the text after
                 ' the final dot is dropped. Example: "C:\a.b\words.txt" gives "C:\a.b\words".
                 For i = 0 To tmpStr.Length - 2
-                    tmpFileDir += tmpStr(i) + "."
+                    tmpPath += tmpStr(i) + "."
                 Next
             End If
 
             ' Removes the trailing dot that the loop adds after the last kept piece.
-            tmpFileDir = tmpFileDir.Remove(tmpFileDir.Length - 1, 1)
-            inputFileDir = tmpFileDir
+            tmpPath = tmpPath.Remove(tmpPath.Length - 1, 1)
 
-            Return inputFileDir
+            Return tmpPath
 
         Catch exp As Exception
             Throw New Exception(exp.Message)
@@ -158,8 +153,6 @@ Public Class Form1
         Try
             tmpString = Me.tbInputFile.Text()
 
-            tmpString.ToCharArray()
-
             If tbInputFile.Text <> "" Then
                 ' The initial directory is only set for a path whose second character is ':', i.e.
                 ' one that starts with a drive letter.
@@ -173,7 +166,7 @@ Public Class Form1
             If OpenFileDialog2.ShowDialog() = DialogResult.OK Then
                 tbInputFile.Text = OpenFileDialog2.FileName
                 ' Example: "C:\w\list.txt" suggests "C:\w\list(Sorted).txt" as the output file.
-                tmpString = getFileDirectory(OpenFileDialog2.FileName)
+                tmpString = getPathWithoutExtension(OpenFileDialog2.FileName)
                 'Since output file has not been set yet, do it for the user
                 tmpString += "(Sorted).txt"
                 tbOutputFile.Text = tmpString
@@ -188,18 +181,18 @@ Public Class Form1
 #Region "Button2 - To set output file..."
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim GetTitle As String
+        Dim previousOutputFile As String
         Try
             Me.SaveFileDialog1.Filter = "txt files (*.txt)|*.txt"
 
             If Me.tbOutputFile.Text <> "" Then
-                GetTitle = Me.tbOutputFile.Text
+                previousOutputFile = Me.tbOutputFile.Text
                 SaveFileDialog1.InitialDirectory = Me.tbOutputFile.Text
             End If
 
             ' On cancel the previous output path is put back.
             If Me.SaveFileDialog1.ShowDialog() = DialogResult.Cancel Then
-                Me.tbOutputFile.Text = GetTitle
+                Me.tbOutputFile.Text = previousOutputFile
                 Exit Sub
             Else
                 Me.tbOutputFile.Text = Me.SaveFileDialog1.FileName
